@@ -135,16 +135,14 @@ Public Class FrmBillSeriesGSTPatch
                     btnSaveSRSeries.Enabled = True
                     btnSaveCHSeries.Enabled = True
                     btnSaveCHRSeries.Enabled = True
-                    ' When the branch combo is locked its value cannot change, so the page is
-                    ' refreshed here directly. Otherwise, setting SelectedValue relies on
-                    ' cmbBranchSelection_SelectedIndexChanged to refresh, which fires only when
-                    ' the value actually changes.
+                    ' An unlocked branch combo is set back to the logged-in branch. The page is
+                    ' then refreshed here directly, since cmbBranchSelection_SelectedIndexChanged
+                    ' fires only when the value actually changes.
                     If cmbBranchSelection.Items.Count > 0 Then
-                        If Not cmbBranchSelection.Enabled Then
-                            RefreshBillSeries(cmbBranchSelection.SelectedValue)
-                        Else
+                        If cmbBranchSelection.Enabled Then
                             cmbBranchSelection.SelectedValue = ClsLOGICGlobal.Cod_BranchCode
                         End If
+                        RefreshBillSeries(cmbBranchSelection.SelectedValue)
                     End If
                 Case "tpPuConfig".ToUpper
                     btnSavePUConfig.Enabled = True

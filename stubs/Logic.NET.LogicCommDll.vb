@@ -1,0 +1,9 @@
+' Stand-in for the host's Logic.NET.LogicCommDll library: the answers of its message boxes.
+Namespace Logic.NET.LogicCommDll
+
+    Public Enum LogicMsgBoxResult
+        Yes = 6
+        No = 7
+    End Enum
+
+End Namespace
