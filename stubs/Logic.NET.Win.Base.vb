@@ -17,10 +17,13 @@ Namespace Logic.NET.Win.Base
 
     Public Class ClassCommFunc
         ''' <summary>
-        ''' Enter moves the focus to the next control, as Tab does.
+        ''' Enter moves the focus to the next control in the tab order of the form that has it.
         ''' </summary>
         Public Sub EnterPress(ByVal paraKeyCode As Keys)
-            If paraKeyCode = Keys.Enter Then SendKeys.Send("{TAB}")
+            If paraKeyCode <> Keys.Enter Then Exit Sub
+            For Each VarForm As Form In Application.OpenForms
+                If VarForm.ContainsFocus Then VarForm.SelectNextControl(VarForm.ActiveControl, True, True, True, True)
+            Next
         End Sub
     End Class
 

@@ -1,3 +1,4 @@
+Imports System.Reflection
 Imports Logic.GSTSeriesCopyPatch
 
 Public Class WizardStartTests
@@ -40,6 +41,34 @@ Public Class WizardStartTests
             VarForm.Show()
             Application.DoEvents()
             Assert.Equal({"Supervisor LogIn Required To Run This Patch."}, VarBoxes.Shown)
+            Assert.False(VarForm.Visible)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub NextBackAndKeysMoveThroughTheWizardAndFinishClosesIt()
+        SampleCompany.Open()
+        Using VarBoxes As New MessageBoxes, VarForm As New FrmBillSeriesGSTPatch
+            VarForm.Show()
+            VarForm.btnNext.PerformClick()
+            VarForm.btnNext.PerformClick()
+            Assert.Equal("tpPuConfig", VarForm.TabControlMain.SelectedTab.Name)
+            Assert.False(VarForm.btnNext.Enabled)
+            VarForm.btnBack.PerformClick()
+            Assert.True(VarForm.btnNext.Enabled)
+
+            ' A letter typed into a new name comes out in capitals; Enter moves on.
+            Dim VarLetter As New KeyPressEventArgs("a"c)
+            GetType(Control).GetMethod("OnKeyPress", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(VarForm.txtNewSLSeries, {VarLetter})
+            Assert.Equal("A"c, VarLetter.KeyChar)
+            VarForm.txtNewSLSeries.Focus()
+            GetType(Control).GetMethod("OnKeyDown", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(VarForm.txtNewSLSeries, {New KeyEventArgs(Keys.Enter)})
+            Assert.Same(VarForm.cmbDefaultSLTaxRegion, VarForm.ActiveControl)
+
+            VarForm.btnBack.PerformClick()
+            Assert.Equal("tpStart", VarForm.TabControlMain.SelectedTab.Name)
+            Assert.False(VarForm.btnBack.Enabled)
+            VarForm.btnFinish.PerformClick()
             Assert.False(VarForm.Visible)
         End Using
     End Sub
