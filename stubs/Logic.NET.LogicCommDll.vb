@@ -3,7 +3,6 @@ Namespace Logic.NET.LogicCommDll
 
     Public Enum LogicMsgBoxResult
         Yes = 6
-        No = 7
     End Enum
 
 End Namespace

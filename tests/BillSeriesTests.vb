@@ -13,10 +13,6 @@ Public Class BillSeriesTests
         Return VarForm
     End Function
 
-    Private Shared Function Texts(ByVal paraTable As DataTable, ByVal paraColumn As String) As String()
-        Return paraTable.Rows.Cast(Of DataRow).Select(Function(VarRow) VarRow(paraColumn).ToString()).ToArray()
-    End Function
-
     Private Shared Function Listed(ByVal paraCombo As ComboBox) As String()
         Return paraCombo.Items.Cast(Of Object).Select(Function(VarItem) paraCombo.GetItemText(VarItem)).ToArray()
     End Function
@@ -33,22 +29,22 @@ Public Class BillSeriesTests
             Dim VarSeries As DataRow = SampleCompany.Query("SELECT * FROM bill_ser WHERE Series = @p0", "GS1").Rows(0)
             Assert.Equal({"GS1", "SL", "1", "True", "False", "4", "0"}, {VarSeries("Series"), VarSeries("Type"), VarSeries("Branch_Code"), VarSeries("Visible"), VarSeries("Show_In_Chal_SR"), VarSeries("Order_"), VarSeries("Number")}.Select(Function(VarValue) VarValue.ToString()))
             Dim VarSeriesCode As Integer = VarSeries("Series_Code")
-            Assert.Equal({"2026"}, Texts(SampleCompany.Query("SELECT FinYear FROM bill_ser_fin_year WHERE Series_Code = @p0", VarSeriesCode), "FinYear"))
+            Assert.Equal({"2026"}, SampleCompany.Texts(SampleCompany.Query("SELECT FinYear FROM bill_ser_fin_year WHERE Series_Code = @p0", VarSeriesCode), "FinYear"))
 
             Dim VarConfig As DataRow = SampleCompany.Query("SELECT * FROM Rpt_Cfg WHERE Rpt_Name = @p0 AND Rpt_Category = @p1 AND Branch_Code = @p2", "GS1", "SALE", 1).Rows(0)
             Assert.Equal({"SALE BILL", New String("0"c, 85) & "f" & New String("0"c, 14), "S1 GENERAL 1", "S1 GENERAL 2", "S1 OTHER"}, {VarConfig("Config_1"), VarConfig("Config_2"), VarConfig("General_1"), VarConfig("General_2"), VarConfig("Other_Info")}.Select(Function(VarValue) VarValue.ToString()))
             Dim VarConfigCode As Integer = VarConfig("Rpt_Code")
-            Assert.Equal({"Product", "Quantity"}, Texts(SampleCompany.Query("SELECT YOUR_NAME FROM RptRequiredcolumns WHERE RPT_CODE = @p0 ORDER BY Rpt_Columns_Code", VarConfigCode), "YOUR_NAME"))
+            Assert.Equal({"Product", "Quantity"}, SampleCompany.Texts(SampleCompany.Query("SELECT YOUR_NAME FROM RptRequiredcolumns WHERE RPT_CODE = @p0 ORDER BY Rpt_Columns_Code", VarConfigCode), "YOUR_NAME"))
 
             ' The patch's LD rows, with EXCISE/UNIT's account replaced by ADD CESS CHARGE (3).
             Dim VarCalculation As DataTable = SampleCompany.Query("SELECT Category_Name, Calculation_Mode, Default_Account FROM CalculationConfig WHERE Rpt_Code = @p0 ORDER BY Code", VarSeriesCode)
-            Assert.Equal({"CGST", "SGST", "IGST", "EXCISE/UNIT"}, Texts(VarCalculation, "Category_Name"))
-            Assert.Equal({"SALE % ON TAXABLE", "SALE % ON TAXABLE", "SALE % ON TAXABLE", "SALE PER UNIT"}, Texts(VarCalculation, "Calculation_Mode"))
-            Assert.Equal({"0", "0", "0", "3"}, Texts(VarCalculation, "Default_Account"))
+            Assert.Equal({"CGST", "SGST", "IGST", "EXCISE/UNIT"}, SampleCompany.Texts(VarCalculation, "Category_Name"))
+            Assert.Equal({"SALE % ON TAXABLE", "SALE % ON TAXABLE", "SALE % ON TAXABLE", "SALE PER UNIT"}, SampleCompany.Texts(VarCalculation, "Calculation_Mode"))
+            Assert.Equal({"0", "0", "0", "3"}, SampleCompany.Texts(VarCalculation, "Default_Account"))
 
             Dim VarDefaults As DataRow = SampleCompany.Query("SELECT * FROM ser_defaults WHERE Rpt_Code = @p0", VarConfigCode).Rows(0)
             Assert.Equal({"2", "9", "THANK YOU"}, {VarDefaults("Tax_Region_Code"), VarDefaults("Default_Print_Type"), VarDefaults("Remarks_1")}.Select(Function(VarValue) VarValue.ToString()))
-            Assert.Equal({"S1 TOUCH KEYS"}, Texts(SampleCompany.Query("SELECT Config_1 FROM Rpt_Cfg WHERE Rpt_Name = @p0 AND Rpt_Category = @p1 AND Parent_rpt_Code = @p2", "GS1", "SALE-TOUCH", VarConfigCode), "Config_1"))
+            Assert.Equal({"S1 TOUCH KEYS"}, SampleCompany.Texts(SampleCompany.Query("SELECT Config_1 FROM Rpt_Cfg WHERE Rpt_Name = @p0 AND Rpt_Category = @p1 AND Parent_rpt_Code = @p2", "GS1", "SALE-TOUCH", VarConfigCode), "Config_1"))
 
             Assert.Equal({"GS1", "S1"}, Listed(VarForm.cmbSaleBillSeries))
             Assert.False(VarForm.btnSaveSLBillSeries.Enabled)
@@ -67,7 +63,7 @@ Public Class BillSeriesTests
             Dim VarSeries As DataRow = SampleCompany.Query("SELECT * FROM bill_ser WHERE Series = @p0", "GCR1").Rows(0)
             ' CR1's Order_ is 1, so the new series takes MAX(Order_) + 1 rather than 0.
             Assert.Equal({"CH", "True", "8"}, {VarSeries("Type"), VarSeries("Show_In_Chal_SR"), VarSeries("Order_")}.Select(Function(VarValue) VarValue.ToString()))
-            Assert.Equal({"CHALLAN RETURN % ON TAXABLE", "CHALLAN RETURN % ON TAXABLE", "CHALLAN RETURN % ON TAXABLE", "CHALLAN RETURN PER UNIT"}, Texts(SampleCompany.Query("SELECT Calculation_Mode FROM CalculationConfig WHERE Rpt_Code = @p0 ORDER BY Code", VarSeries("Series_Code")), "Calculation_Mode"))
+            Assert.Equal({"CHALLAN RETURN % ON TAXABLE", "CHALLAN RETURN % ON TAXABLE", "CHALLAN RETURN % ON TAXABLE", "CHALLAN RETURN PER UNIT"}, SampleCompany.Texts(SampleCompany.Query("SELECT Calculation_Mode FROM CalculationConfig WHERE Rpt_Code = @p0 ORDER BY Code", VarSeries("Series_Code")), "Calculation_Mode"))
             Assert.Equal({"CR1", "GCR1"}, Listed(VarForm.cmbChallanReturnSeries))
             Assert.Equal({"C1"}, Listed(VarForm.cmbChallanSeries))
         End Using
@@ -87,7 +83,7 @@ Public Class BillSeriesTests
 
             VarForm.btnSaveSLBillSeries.PerformClick()
             Assert.Equal(2, VarBoxes.Shown.Count)
-            Assert.Equal({"CGST", "SGST", "IGST", "EXCISE/UNIT"}, Texts(SampleCompany.Query("SELECT Category_Name FROM CalculationConfig WHERE Rpt_Code = @p0 ORDER BY Code", 3), "Category_Name"))
+            Assert.Equal({"CGST", "SGST", "IGST", "EXCISE/UNIT"}, SampleCompany.Texts(SampleCompany.Query("SELECT Category_Name FROM CalculationConfig WHERE Rpt_Code = @p0 ORDER BY Code", 3), "Category_Name"))
             Assert.Equal(2L, SampleCompany.Scalar("SELECT Tax_Region_Code FROM ser_defaults WHERE Rpt_Code = @p0", 1))
             Assert.Equal("f", SampleCompany.Scalar("SELECT substr(Config_2, 86, 1) FROM Rpt_Cfg WHERE Rpt_Code = @p0", 1))
             Assert.Equal(8L, SampleCompany.Scalar("SELECT COUNT(*) FROM bill_ser"))

@@ -33,6 +33,10 @@ Friend Module SampleCompany
     Public Function Scalar(ByVal paraSql As String, ByVal ParamArray paraValues() As Object) As Object
         Return New LogicDataConnection(Environment.GetEnvironmentVariable("LOGIC_DB")).ExecuteScaler(paraSql, paraValues)
     End Function
+
+    Public Function Texts(ByVal paraTable As DataTable, ByVal paraColumn As String) As String()
+        Return paraTable.Rows.Cast(Of DataRow).Select(Function(VarRow) VarRow(paraColumn).ToString()).ToArray()
+    End Function
 End Module
 
 ''' <summary>

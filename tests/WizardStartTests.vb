@@ -7,7 +7,7 @@ Public Class WizardStartTests
     Public Sub StartOpensOnTheCompanyAndNextShowsTheBranchSeries()
         SampleCompany.Open()
         For Each VarOldName As String In {"Purchase Configuratio-CGST/SGST", "Purchase Configuratio-IGST", "Purchase Return Configuratio-CGST/SGST", "Purchase Return Configuratio-IGST"}
-            SampleCompany.Scalar("INSERT INTO Rpt_Cfg (Rpt_Name, Rpt_Category, Config_1, Number) VALUES (@p0, 'PU', @p1, 0)", VarOldName, New String("0"c, 200))
+            SampleCompany.Scalar("INSERT INTO Rpt_Cfg (Rpt_Name, Rpt_Category, Config_1, Number) VALUES (@p0, @p1, @p2, @p3)", VarOldName, "PU", New String("0"c, 200), 0)
         Next
         Using VarBoxes As New MessageBoxes, VarForm As New FrmBillSeriesGSTPatch
             VarForm.Show()
