@@ -15,8 +15,8 @@ Public Class WizardStartTests
             Assert.Equal(2, VarForm.cmbBranchSelection.Items.Count)
             Assert.True(VarForm.btnNext.Enabled)
             Dim VarRenamed As DataTable = SampleCompany.Query("SELECT Rpt_Name, substr(Config_1, 199, 1) AS Char199 FROM Rpt_Cfg WHERE Rpt_Name LIKE 'PURCHASE % - %' ORDER BY Rpt_Name")
-            Assert.Equal({"PURCHASE RETURN - CGST/SGST", "PURCHASE RETURN - IGST", "PURCHASE VOUCHER - CGST/SGST", "PURCHASE VOUCHER - IGST"}, VarRenamed.Rows.Cast(Of DataRow).Select(Function(VarRow) VarRow("Rpt_Name").ToString()))
-            Assert.All(VarRenamed.Rows.Cast(Of DataRow), Sub(VarRow) Assert.Equal("3", VarRow("Char199")))
+            Assert.Equal({"PURCHASE RETURN - CGST/SGST", "PURCHASE RETURN - IGST", "PURCHASE VOUCHER - CGST/SGST", "PURCHASE VOUCHER - IGST"}, SampleCompany.Texts(VarRenamed, "Rpt_Name"))
+            Assert.Equal({"3", "3", "3", "3"}, SampleCompany.Texts(VarRenamed, "Char199"))
 
             VarForm.btnNext.PerformClick()
             Assert.Equal("tpBillSeries", VarForm.TabControlMain.SelectedTab.Name)
