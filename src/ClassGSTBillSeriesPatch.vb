@@ -244,7 +244,7 @@ Public Class ClassGSTBillSeriesPatch
                         End If
 
                         If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Default_Printing_List".ToUpper Then
-                            vartemp1 = VarDb.ExecuteScaler("select rpt_code from ser_defaults where rpt_code = " & VarNewSLConfigCode & "") & ""
+                            vartemp1 = VarDb.ExecuteScaler("select Default_Printing_List from ser_defaults where rpt_code = " & VarNewSLConfigCode & "") & ""
                             If vartemp1.Trim <> "" Then
                                 vartemp1 = vartemp1 & "," & paraPrintCode
                                 VarDb.SetFieldValue("Default_Printing_List", vartemp1)

@@ -72,6 +72,7 @@ Public Class BillSeriesTests
     <Fact>
     Public Sub ANameThatExistsIsUpdatedOnlyWhenConfirmed()
         SampleCompany.Open()
+        SampleCompany.Scalar("UPDATE ser_defaults SET Default_Printing_List = @p0 WHERE Rpt_Code = @p1", "5", 1)
         Using VarBoxes As New MessageBoxes(DialogResult.No, DialogResult.Yes), VarForm As FrmBillSeriesGSTPatch = OpenBillSeriesPage()
             ' C1 is the branch's challan series (code 3); the sale source is S1 (configuration 1).
             VarForm.txtNewSLSeries.Text = "C1"
@@ -85,6 +86,8 @@ Public Class BillSeriesTests
             Assert.Equal(2, VarBoxes.Shown.Count)
             Assert.Equal({"CGST", "SGST", "IGST", "EXCISE/UNIT"}, SampleCompany.Texts(SampleCompany.Query("SELECT Category_Name FROM CalculationConfig WHERE Rpt_Code = @p0 ORDER BY Code", 3), "Category_Name"))
             Assert.Equal(2L, SampleCompany.Scalar("SELECT Tax_Region_Code FROM ser_defaults WHERE Rpt_Code = @p0", 1))
+            ' The existing printing list gains the chosen print format, SALE INVOICE (9).
+            Assert.Equal("5,9", SampleCompany.Scalar("SELECT Default_Printing_List FROM ser_defaults WHERE Rpt_Code = @p0", 1))
             Assert.Equal("f", SampleCompany.Scalar("SELECT substr(Config_2, 86, 1) FROM Rpt_Cfg WHERE Rpt_Code = @p0", 1))
             Assert.Equal(8L, SampleCompany.Scalar("SELECT COUNT(*) FROM bill_ser"))
             Assert.Equal(11L, SampleCompany.Scalar("SELECT COUNT(*) FROM Rpt_Cfg"))
