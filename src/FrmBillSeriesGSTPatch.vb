@@ -198,8 +198,8 @@ Public Class FrmBillSeriesGSTPatch
             SQLPUPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (substring(config_1,64,1)='1' or substring(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
             SQLPUPRConfigIGST = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (substring(config_1,64,1)='1' or substring(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
         Else
-            SQLPUPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
-            SQLPUPRConfigIGST = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
+            SQLPUPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
+            SQLPUPRConfigIGST = "select Rpt_Name,Rpt_Code from rpt_cfg where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
         End If
 
 
