@@ -39,21 +39,21 @@ Public Class ClassGSTBillSeriesPatch
         Dim VarSeriesName As String
         Dim VarDtGSTApp As DataTable
         Dim VarDtCalculationConfig As DataTable
-        Dim CViewRow As DataRow
+        Dim VarGSTAppRow As DataRow
         Dim VarDtColumn As DataColumn
         Dim VarDefAccount As Double
-        Dim VarDTSourceServiesDefault As DataTable
-        Dim VarCloneServiesDefaultRow As DataRow
-        Dim VarCloneServiesDefaultColumn As DataColumn
-        Dim VarDTAppSeries As DataTable
-        Dim VarCFForTouchConfig As Double
+        Dim VarDTSourceSeriesDefault As DataTable
+        Dim VarCloneSeriesDefaultRow As DataRow
+        Dim VarCloneSeriesDefaultColumn As DataColumn
+        Dim VarDTTouchConfig As DataTable
+        Dim VarTouchConfigCode As Double
         Dim VarTouchCloneRow As DataRow
         Dim VarTouchAppCloneColumn As DataColumn
         Dim VarResult As Object
         Dim ex As Exception
 
         Dim VarDb As LogicADONET.LogicDataConnection
-        Dim vartemp1 As String
+        Dim VarPrintingList As String
 
         Try
             VarClsLOGICGlobal.DataPath("", "")
@@ -178,15 +178,15 @@ Public Class ClassGSTBillSeriesPatch
                 VarDtGSTApp = VarDTGSTAppSeries.CopyToDataTable
             End If
 
-            For Each CViewRow In VarDtGSTApp.Rows
+            For Each VarGSTAppRow In VarDtGSTApp.Rows
                 ' Rows are matched on the series code and category name, so rerunning for the same
                 ' series edits the existing rows instead of adding duplicates.
-                If Not (Val(VarDb.ExecuteScaler(" SELECT Code FROM CalculationConfig WHERE rpt_code=" & VarSeriesCode & " and category_name='" & CViewRow("Category_Name").ToString.Replace("'", "''") & "'") & "") > 0) Then
+                If Not (Val(VarDb.ExecuteScaler(" SELECT Code FROM CalculationConfig WHERE rpt_code=" & VarSeriesCode & " and category_name='" & VarGSTAppRow("Category_Name").ToString.Replace("'", "''") & "'") & "") > 0) Then
                     VarDb.InsertRecord("CalculationConfig")
                     VarDb.SetFieldValue("Rpt_Code", VarSeriesCode)
-                    VarDb.SetFieldValue("Category_Name", CViewRow("Category_Name"))
+                    VarDb.SetFieldValue("Category_Name", VarGSTAppRow("Category_Name"))
                 Else
-                    VarDb.EditRecord("CalculationConfig", " WHERE rpt_code=" & VarSeriesCode & " and category_name='" & CViewRow("Category_Name").ToString.Replace("'", "''") & "'")
+                    VarDb.EditRecord("CalculationConfig", " WHERE rpt_code=" & VarSeriesCode & " and category_name='" & VarGSTAppRow("Category_Name").ToString.Replace("'", "''") & "'")
                 End If
                 For Each VarDtColumn In VarDtGSTApp.Columns
                     ' Series exists only in the exported patch data, not in CalculationConfig.
@@ -200,24 +200,24 @@ Public Class ClassGSTBillSeriesPatch
                     ' CESS CHARGE account when that account exists. Otherwise the field keeps
                     ' whatever the new or edited row already holds. Zero or negative values fall
                     ' to the Else and are copied.
-                    If VarDtColumn.ColumnName.ToUpper = "Default_Account".ToUpper AndAlso CViewRow(VarDtColumn.ColumnName) > 0 Then
-                        If CViewRow("Category_Name").ToString.Trim.ToUpper = "EXCISE/UNIT" Then
+                    If VarDtColumn.ColumnName.ToUpper = "Default_Account".ToUpper AndAlso VarGSTAppRow(VarDtColumn.ColumnName) > 0 Then
+                        If VarGSTAppRow("Category_Name").ToString.Trim.ToUpper = "EXCISE/UNIT" Then
                             VarDefAccount = Val(VarDb.ExecuteScaler("SELECT Act_Code FROM Accounts WHERE Act_Name = 'ADD CESS CHARGE'") & "")
                             If VarDefAccount > 0 Then
                                 VarDb.SetFieldValue(VarDtColumn.ColumnName, CInt(VarDefAccount))
                             End If
                         End If
                     Else
-                        VarDb.SetFieldValue(VarDtColumn.ColumnName, CViewRow(VarDtColumn.ColumnName))
+                        VarDb.SetFieldValue(VarDtColumn.ColumnName, VarGSTAppRow(VarDtColumn.ColumnName))
                     End If
                 Next
                 VarDb.Update()
             Next
 
             'copy ser default:
-            VarDTSourceServiesDefault = VarDb.ExecuteQuery("SELECT * FROM ser_defaults Where Rpt_Code =" & paraSourceConfigCode)
-            If VarDTSourceServiesDefault.Rows.Count > 0 Then
-                For Each VarCloneServiesDefaultRow In VarDTSourceServiesDefault.Rows
+            VarDTSourceSeriesDefault = VarDb.ExecuteQuery("SELECT * FROM ser_defaults Where Rpt_Code =" & paraSourceConfigCode)
+            If VarDTSourceSeriesDefault.Rows.Count > 0 Then
+                For Each VarCloneSeriesDefaultRow In VarDTSourceSeriesDefault.Rows
                     ' Every source row writes onto the same destination row: the first inserts it
                     ' and later ones find and edit it. With several source rows, the last one's
                     ' values remain.
@@ -228,30 +228,30 @@ Public Class ClassGSTBillSeriesPatch
                         'COPY SERIES
                         VarDb.EditRecord("ser_defaults", " WHERE rpt_code=" & VarNewSLConfigCode & "")
                     End If
-                    For Each VarCloneServiesDefaultColumn In VarDTSourceServiesDefault.Columns
-                        If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Rpt_Code".ToUpper Then
+                    For Each VarCloneSeriesDefaultColumn In VarDTSourceSeriesDefault.Columns
+                        If VarCloneSeriesDefaultColumn.ColumnName.ToUpper = "Rpt_Code".ToUpper Then
                             Continue For
                         End If
                         ' Tax region and print type come from the parameters, not from the source
                         ' configuration.
-                        If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Tax_Region_Code".ToUpper Then
+                        If VarCloneSeriesDefaultColumn.ColumnName.ToUpper = "Tax_Region_Code".ToUpper Then
                             VarDb.SetFieldValue("Tax_Region_Code", paraTaxRegionCode)
                             Continue For
                         End If
-                        If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Default_Print_Type".ToUpper Then
+                        If VarCloneSeriesDefaultColumn.ColumnName.ToUpper = "Default_Print_Type".ToUpper Then
                             VarDb.SetFieldValue("Default_Print_Type", paraPrintCode)
                             Continue For
                         End If
 
-                        If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Default_Printing_List".ToUpper Then
-                            vartemp1 = VarDb.ExecuteScaler("select Default_Printing_List from ser_defaults where rpt_code = " & VarNewSLConfigCode & "") & ""
-                            If vartemp1.Trim <> "" Then
-                                vartemp1 = vartemp1 & "," & paraPrintCode
-                                VarDb.SetFieldValue("Default_Printing_List", vartemp1)
+                        If VarCloneSeriesDefaultColumn.ColumnName.ToUpper = "Default_Printing_List".ToUpper Then
+                            VarPrintingList = VarDb.ExecuteScaler("select Default_Printing_List from ser_defaults where rpt_code = " & VarNewSLConfigCode & "") & ""
+                            If VarPrintingList.Trim <> "" Then
+                                VarPrintingList = VarPrintingList & "," & paraPrintCode
+                                VarDb.SetFieldValue("Default_Printing_List", VarPrintingList)
                             End If
                             Continue For
                         End If
-                        VarDb.SetFieldValue(VarCloneServiesDefaultColumn.ColumnName, VarCloneServiesDefaultRow(VarCloneServiesDefaultColumn.ColumnName))
+                        VarDb.SetFieldValue(VarCloneSeriesDefaultColumn.ColumnName, VarCloneSeriesDefaultRow(VarCloneSeriesDefaultColumn.ColumnName))
                     Next
                     VarDb.Update()
                 Next
@@ -279,15 +279,15 @@ Public Class ClassGSTBillSeriesPatch
 
 
             'TOUCH SCREEN
-            VarDTAppSeries = VarDb.ExecuteQuery("SELECT * FROM Rpt_Cfg Where Rpt_Category ='SALE-TOUCH' AND Rpt_Name IN(SELECT Rpt_Name FROM Rpt_Cfg Where Rpt_Code = " & paraSourceConfigCode & ")")
-            For Each VarTouchCloneRow In VarDTAppSeries.Rows
+            VarDTTouchConfig = VarDb.ExecuteQuery("SELECT * FROM Rpt_Cfg Where Rpt_Category ='SALE-TOUCH' AND Rpt_Name IN(SELECT Rpt_Name FROM Rpt_Cfg Where Rpt_Code = " & paraSourceConfigCode & ")")
+            For Each VarTouchCloneRow In VarDTTouchConfig.Rows
                 ' Checked inside the loop, so once the first layout is inserted under the new
                 ' name, further matching source rows are skipped. At most one layout is created
                 ' per name.
-                VarCFForTouchConfig = Val(VarDb.ExecuteScaler("select rpt_code from Rpt_Cfg where Rpt_Category ='SALE-TOUCH' AND Rpt_Name ='" & paraNewSeriesName.Replace("'", "''") & "'") & "")
-                If VarCFForTouchConfig <= 0 Then
+                VarTouchConfigCode = Val(VarDb.ExecuteScaler("select rpt_code from Rpt_Cfg where Rpt_Category ='SALE-TOUCH' AND Rpt_Name ='" & paraNewSeriesName.Replace("'", "''") & "'") & "")
+                If VarTouchConfigCode <= 0 Then
                     VarDb.InsertRecord("Rpt_Cfg")
-                    For Each VarTouchAppCloneColumn In VarDTAppSeries.Columns
+                    For Each VarTouchAppCloneColumn In VarDTTouchConfig.Columns
                         ' Rpt_Code is skipped so the database assigns a new key. The name,
                         ' category and parent link are set to the new series and configuration.
                         If VarTouchAppCloneColumn.ColumnName.ToUpper = "Rpt_Code".ToUpper Then
@@ -313,14 +313,13 @@ Public Class ClassGSTBillSeriesPatch
 
             Try
                 VarResult = VarDb.ExecuteScaler("SELECT Config_2 FROM Rpt_Cfg WHERE Rpt_Code = " & VarNewSLConfigCode)
-                Dim VarTempConfig As String
-                VarTempConfig = VarResult
+                Dim VarConfig2 As String
+                VarConfig2 = VarResult
                 ' The Mid statement replaces one character in place and keeps the length. A null
                 ' Config_2, or one shorter than 86 characters, throws; the empty Catch lets the
                 ' series still commit without this change.
-                Mid(VarTempConfig, 86, 1) = "f"
-                VarResult = VarTempConfig
-                VarDb.ExecuteQuery("Update Rpt_Cfg Set Config_2 ='" & VarResult.ToString.Trim.Replace("'", "''") & "' WHERE Rpt_Code = " & VarNewSLConfigCode)
+                Mid(VarConfig2, 86, 1) = "f"
+                VarDb.ExecuteQuery("Update Rpt_Cfg Set Config_2 ='" & VarConfig2.Trim.Replace("'", "''") & "' WHERE Rpt_Code = " & VarNewSLConfigCode)
             Catch ex
             End Try
 
@@ -349,18 +348,17 @@ Public Class ClassGSTBillSeriesPatch
     ''' </summary>
     Public Function SavePUConfig(ByVal paraSourceConfigCode As Int32, ByVal paraConfigName As String, ByVal paraTaxRegionCode As Int32, ByVal paraUseFor As String) As Boolean
         Dim VarOK As Boolean = False
-        Dim VarRptCode As Int32 = 0
-        Dim VarSameConfigCode As Int32
-        Dim VarDTSameCofigMatchSeries As DataRow()
+        Dim VarNewConfigCode As Int32
+        Dim VarDTGSTAppSeries As DataRow()
         Dim VarSeriesName As String
         Dim VarDtGSTApp As DataTable
         Dim VarDtCalculationConfig As DataTable
-        Dim CViewRow As DataRow
+        Dim VarGSTAppRow As DataRow
         Dim VarDtColumn As DataColumn
         Dim VarDefAccount As Double
         Dim VarDTSourceConfigDefault As DataTable
-        Dim VarCloneServiesDefaultRow As DataRow
-        Dim VarCloneServiesDefaultColumn As DataColumn
+        Dim VarCloneConfigDefaultRow As DataRow
+        Dim VarCloneConfigDefaultColumn As DataColumn
 
         Dim VarDb As LogicADONET.LogicDataConnection
 
@@ -371,17 +369,17 @@ Public Class ClassGSTBillSeriesPatch
 
             ' Returns the new code, -1 when a PU configuration with this name already exists, or 0
             ' when the source is not exactly one PU row. Only a positive code continues.
-            VarSameConfigCode = SavePUConfiguration(paraSourceConfigCode, paraConfigName)
-            If VarSameConfigCode > 0 Then
+            VarNewConfigCode = SavePUConfiguration(paraSourceConfigCode, paraConfigName)
+            If VarNewConfigCode > 0 Then
                 _frmCopyPUConfig = New ClassUICopySaleConfig(SharedMethods.ClsGlobalBaseShared)
-                _frmCopyPUConfig.PropDestConfigCode = VarSameConfigCode
+                _frmCopyPUConfig.PropDestConfigCode = VarNewConfigCode
                 _frmCopyPUConfig.PropRpt_Category = "PU"
                 _frmCopyPUConfig.RaiseFormLoad(Nothing)
                 If Not _frmCopyPUConfig.CopyConfigurationForGST(paraSourceConfigCode, True) Then
                     Throw New System.ComponentModel.WarningException("Copy Configuration Failed...")
                 End If
             Else
-                If VarSameConfigCode <> -1 Then
+                If VarNewConfigCode <> -1 Then
                     Throw New System.ComponentModel.WarningException("Configuration Creation Process Failed...")
                 Else
                     Throw New System.ComponentModel.WarningException("Configuration Already Updated...")
@@ -395,40 +393,40 @@ Public Class ClassGSTBillSeriesPatch
             Select Case paraUseFor
                 Case "PU"
                     VarSeriesName = "LD"
-                    VarDb.ExecuteQuery("UPDATE Rpt_Cfg SET [Number] = 1 WHERE Rpt_Code =" & VarSameConfigCode)
+                    VarDb.ExecuteQuery("UPDATE Rpt_Cfg SET [Number] = 1 WHERE Rpt_Code =" & VarNewConfigCode)
                 Case "PR"
                     VarSeriesName = "SR"
-                    VarDb.ExecuteQuery("UPDATE Rpt_Cfg SET [Number] = 3 WHERE Rpt_Code =" & VarSameConfigCode)
+                    VarDb.ExecuteQuery("UPDATE Rpt_Cfg SET [Number] = 3 WHERE Rpt_Code =" & VarNewConfigCode)
 
             End Select
 
-            VarDTSameCofigMatchSeries = VarDtCalculationConfig.Select(" Series = '" & VarSeriesName & "'")
-            If (VarDTSameCofigMatchSeries IsNot Nothing) AndAlso (VarDTSameCofigMatchSeries.Count > 0) Then
-                VarDtGSTApp = VarDTSameCofigMatchSeries.CopyToDataTable
+            VarDTGSTAppSeries = VarDtCalculationConfig.Select(" Series = '" & VarSeriesName & "'")
+            If (VarDTGSTAppSeries IsNot Nothing) AndAlso (VarDTGSTAppSeries.Count > 0) Then
+                VarDtGSTApp = VarDTGSTAppSeries.CopyToDataTable
             End If
 
-            For Each CViewRow In VarDtGSTApp.Rows
-                If Not (Val(VarDb.ExecuteScaler(" SELECT Code FROM CalculationConfig WHERE rpt_code=" & VarSameConfigCode & " and category_name='" & CViewRow("Category_Name").ToString.Replace("'", "''") & "'") & "") > 0) Then
+            For Each VarGSTAppRow In VarDtGSTApp.Rows
+                If Not (Val(VarDb.ExecuteScaler(" SELECT Code FROM CalculationConfig WHERE rpt_code=" & VarNewConfigCode & " and category_name='" & VarGSTAppRow("Category_Name").ToString.Replace("'", "''") & "'") & "") > 0) Then
                     VarDb.InsertRecord("CalculationConfig")
-                    VarDb.SetFieldValue("Rpt_Code", VarSameConfigCode)
-                    VarDb.SetFieldValue("Category_Name", CViewRow("Category_Name"))
+                    VarDb.SetFieldValue("Rpt_Code", VarNewConfigCode)
+                    VarDb.SetFieldValue("Category_Name", VarGSTAppRow("Category_Name"))
                 Else
-                    VarDb.EditRecord("CalculationConfig", " WHERE rpt_code=" & VarSameConfigCode & " and category_name='" & CViewRow("Category_Name").ToString.Replace("'", "''") & "'")
+                    VarDb.EditRecord("CalculationConfig", " WHERE rpt_code=" & VarNewConfigCode & " and category_name='" & VarGSTAppRow("Category_Name").ToString.Replace("'", "''") & "'")
                 End If
                 For Each VarDtColumn In VarDtGSTApp.Columns
                     If VarDtColumn.ColumnName.ToUpper = "Series".ToUpper Then Continue For
                     If VarDtColumn.ColumnName.ToUpper = "Code".ToUpper Then Continue For
                     If VarDtColumn.ColumnName.ToUpper = "Rpt_Code".ToUpper Then Continue For
                     If VarDtColumn.ColumnName.ToUpper = "Category_Name".ToUpper Then Continue For
-                    If VarDtColumn.ColumnName.ToUpper = "Default_Account".ToUpper AndAlso CViewRow(VarDtColumn.ColumnName) > 0 Then
-                        If CViewRow("Category_Name").ToString.Trim.ToUpper = "EXCISE/UNIT" Then
+                    If VarDtColumn.ColumnName.ToUpper = "Default_Account".ToUpper AndAlso VarGSTAppRow(VarDtColumn.ColumnName) > 0 Then
+                        If VarGSTAppRow("Category_Name").ToString.Trim.ToUpper = "EXCISE/UNIT" Then
                             VarDefAccount = Val(VarDb.ExecuteScaler("SELECT Act_Code FROM Accounts WHERE Act_Name = 'ADD CESS CHARGE'") & "")
                             If VarDefAccount > 0 Then
                                 VarDb.SetFieldValue(VarDtColumn.ColumnName, CInt(VarDefAccount))
                             End If
                         End If
                     Else
-                        VarDb.SetFieldValue(VarDtColumn.ColumnName, CViewRow(VarDtColumn.ColumnName))
+                        VarDb.SetFieldValue(VarDtColumn.ColumnName, VarGSTAppRow(VarDtColumn.ColumnName))
                     End If
                 Next
                 VarDb.Update()
@@ -436,31 +434,31 @@ Public Class ClassGSTBillSeriesPatch
 
             VarDTSourceConfigDefault = VarDb.ExecuteQuery("SELECT * FROM ser_defaults Where Rpt_Code =" & paraSourceConfigCode)
             If VarDTSourceConfigDefault.Rows.Count > 0 Then
-                For Each VarCloneServiesDefaultRow In VarDTSourceConfigDefault.Rows
-                    If Not (Val(VarDb.ExecuteScaler("select rpt_code from ser_defaults where rpt_code = " & VarSameConfigCode & "") & "") > 0) Then
+                For Each VarCloneConfigDefaultRow In VarDTSourceConfigDefault.Rows
+                    If Not (Val(VarDb.ExecuteScaler("select rpt_code from ser_defaults where rpt_code = " & VarNewConfigCode & "") & "") > 0) Then
                         VarDb.InsertRecord("ser_defaults")
-                        VarDb.SetFieldValue("Rpt_Code", VarSameConfigCode)
+                        VarDb.SetFieldValue("Rpt_Code", VarNewConfigCode)
                     Else
                         'COPY SERIES
-                        VarDb.EditRecord("ser_defaults", " WHERE rpt_code=" & VarSameConfigCode & "")
+                        VarDb.EditRecord("ser_defaults", " WHERE rpt_code=" & VarNewConfigCode & "")
                     End If
-                    For Each VarCloneServiesDefaultColumn In VarDTSourceConfigDefault.Columns
-                        If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Rpt_Code".ToUpper Then
+                    For Each VarCloneConfigDefaultColumn In VarDTSourceConfigDefault.Columns
+                        If VarCloneConfigDefaultColumn.ColumnName.ToUpper = "Rpt_Code".ToUpper Then
                             Continue For
                         End If
                         ' Unlike the sale copy, only the tax region is overridden; print settings
                         ' are copied from the source.
-                        If VarCloneServiesDefaultColumn.ColumnName.ToUpper = "Tax_Region_Code".ToUpper Then
+                        If VarCloneConfigDefaultColumn.ColumnName.ToUpper = "Tax_Region_Code".ToUpper Then
                             VarDb.SetFieldValue("Tax_Region_Code", paraTaxRegionCode)
                             Continue For
                         End If
-                        VarDb.SetFieldValue(VarCloneServiesDefaultColumn.ColumnName, VarCloneServiesDefaultRow(VarCloneServiesDefaultColumn.ColumnName))
+                        VarDb.SetFieldValue(VarCloneConfigDefaultColumn.ColumnName, VarCloneConfigDefaultRow(VarCloneConfigDefaultColumn.ColumnName))
                     Next
                     VarDb.Update()
                 Next
             Else
                 VarDb.InsertRecord("ser_defaults")
-                VarDb.SetFieldValue("Rpt_Code", VarSameConfigCode)
+                VarDb.SetFieldValue("Rpt_Code", VarNewConfigCode)
                 VarDb.SetFieldValue("Comp_Code", " ")
                 VarDb.SetFieldValue("Godown_Code", " ")
                 VarDb.SetFieldValue("Remarks_1", " ")
@@ -481,13 +479,13 @@ Public Class ClassGSTBillSeriesPatch
 
             ' Runs on the same shared connection inside this transaction but swallows its own
             ' errors, so a failed Config_1 change does not roll back the configuration.
-            UpdatePUConfig(VarSameConfigCode)
+            UpdatePUConfig(VarNewConfigCode)
 
             VarDb.CommitTransaction()
             VarOK = True
             VarDb = Nothing
 
-            If VarSameConfigCode > 0 Then
+            If VarNewConfigCode > 0 Then
                 Return True
             Else
                 Return False
@@ -567,15 +565,14 @@ Public Class ClassGSTBillSeriesPatch
             Dim Clsdb As LogicADONET.LogicDataConnection = SharedMethods.DbLogicDb
             Dim VarResult As Object = Clsdb.ExecuteScaler("SELECT Config_1 FROM Rpt_Cfg WHERE Rpt_Code = " & paraRptCode)
             If (VarResult & "").Trim <> "" Then
-                Dim dd As String = VarResult
+                Dim VarConfig1 As String = VarResult
                 ' Replaces character 199 in place. A Config_1 shorter than 199 characters throws,
                 ' and the outer Catch swallows every error, so callers never learn the change was
                 ' skipped.
-                Mid(dd, 199, 1) = "3"
-                VarResult = dd
+                Mid(VarConfig1, 199, 1) = "3"
                 ' The whole value is trimmed before writing, so leading or trailing spaces in
                 ' Config_1 are not kept.
-                Clsdb.ExecuteQuery("Update Rpt_Cfg Set Config_1 ='" & VarResult.ToString.Trim.Replace("'", "''") & "' WHERE Rpt_Code = " & paraRptCode)
+                Clsdb.ExecuteQuery("Update Rpt_Cfg Set Config_1 ='" & VarConfig1.Trim.Replace("'", "''") & "' WHERE Rpt_Code = " & paraRptCode)
             End If
             Clsdb = Nothing
         Catch ex As Exception
@@ -713,7 +710,7 @@ Public Class ClassGSTBillSeriesPatch
     End Function
 
     Public Sub CreatePatchDataSet()
-        Dim VarDsone As New DataSet
+        Dim VarDsPatch As New DataSet
         Dim VarQueryString As String
         Dim VarDtCalculationConfig As DataTable
         ' Series is joined in so the rows can later be picked per series type. The copy loops skip
@@ -721,11 +718,11 @@ Public Class ClassGSTBillSeriesPatch
         VarQueryString = "Select Bill_Ser.Series, CalculationConfig.* From CalculationConfig, Bill_Ser  WHERE CalculationConfig.Rpt_Code = Bill_Ser.Series_Code  AND  Bill_Ser.Series IN('LD','SR','SH','CHR')"
         VarDtCalculationConfig = SharedMethods.ClsLOGICGlobal.PropLogicDB.ExecuteQuery(VarQueryString)
         VarDtCalculationConfig.TableName = "CalculationConfig"
-        VarDsone.Tables.Add(VarDtCalculationConfig)
+        VarDsPatch.Tables.Add(VarDtCalculationConfig)
 
         ' WriteSchema keeps the column types, so ReadXml restores them when the file is read back
         ' as a resource.
-        VarDsone.WriteXml("D:\DotNetProjects\Logic.GSTPatch\Logic.GSTSeriesCopyPatch\GST_Series_Patch.xml", XmlWriteMode.WriteSchema)
+        VarDsPatch.WriteXml("D:\DotNetProjects\Logic.GSTPatch\Logic.GSTSeriesCopyPatch\GST_Series_Patch.xml", XmlWriteMode.WriteSchema)
 
 
     End Sub
