@@ -154,7 +154,7 @@ Public Class ClassGSTBillSeriesPatch
             VarDtGSTApp = New DataTable
             ' Reads the table loaded by GetGSTPatchFile. If that has not run, this is Nothing and
             ' the Select below throws.
-            VarDtCalculationConfig = GetMasterTableTable("CalculationConfig")
+            VarDtCalculationConfig = GetMasterTable("CalculationConfig")
             ' Maps paraUseFor to the series name the patch rows were exported under (see
             ' CreatePatchDataSet): SL to LD, SR to SR, CH to SH, CHR to CHR. Any other value falls
             ' back to NN.
@@ -386,7 +386,7 @@ Public Class ClassGSTBillSeriesPatch
                 End If
             End If
             VarDtGSTApp = New DataTable
-            VarDtCalculationConfig = GetMasterTableTable("CalculationConfig")
+            VarDtCalculationConfig = GetMasterTable("CalculationConfig")
             VarSeriesName = "NN"
             ' PU sets Number to 1 and uses the LD rows; PR sets Number to 3 and uses the SR rows.
             ' Any other value leaves Number unchanged and uses NN.
@@ -503,7 +503,7 @@ Public Class ClassGSTBillSeriesPatch
     ''' change. The names must match the stored text exactly as written here. Once renamed they no
     ''' longer match, so a second run changes nothing.
     ''' </summary>
-    Public Sub UpdateOldCofigName()
+    Public Sub UpdateOldConfigName()
         Dim VarOK As Boolean = False
         Dim VardtConfigName As DataTable
         Dim VarDr As DataRow
@@ -682,7 +682,7 @@ Public Class ClassGSTBillSeriesPatch
         Return NewRptCode
     End Function
 
-    Public Function GetMasterTableTable(ByVal paraTableName As String) As DataTable
+    Public Function GetMasterTable(ByVal paraTableName As String) As DataTable
         ' Returns Nothing when GetGSTPatchFile has not loaded the table.
         If VarDsMainPatch.Tables.Contains(paraTableName) = True Then
             Return VarDsMainPatch.Tables(paraTableName)

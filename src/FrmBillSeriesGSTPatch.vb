@@ -41,7 +41,7 @@ Public Class FrmBillSeriesGSTPatch
 
             Me.Text = "LOGIC GST Patch [" & ClsLOGICGlobal.PropClsCompanyDetails.CompanyName & "]"
             ObjClassGSTPatch = New ClassGSTBillSeriesPatch()
-            ObjClassGSTPatch.UpdateOldCofigName()
+            ObjClassGSTPatch.UpdateOldConfigName()
             ' Next stays disabled unless GetGSTPatchFile returns True, so the wizard cannot leave
             ' the start page otherwise.
             If ObjClassGSTPatch.GetGSTPatchFile() Then

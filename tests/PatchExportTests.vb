@@ -27,7 +27,7 @@ Public Class PatchExportTests
 
         Dim VarPatch As New ClassGSTBillSeriesPatch
         Assert.True(VarPatch.GetGSTPatchFile())
-        Dim VarEmbedded As DataTable = VarPatch.GetMasterTableTable("CalculationConfig")
+        Dim VarEmbedded As DataTable = VarPatch.GetMasterTable("CalculationConfig")
         Assert.Equal(VarRows.Rows.Cast(Of DataRow).Select(Function(VarRow) String.Join("|", VarRow.ItemArray)), VarEmbedded.Rows.Cast(Of DataRow).Select(Function(VarRow) String.Join("|", VarRow.ItemArray)))
     End Sub
 
