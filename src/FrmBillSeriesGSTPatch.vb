@@ -158,9 +158,9 @@ Public Class FrmBillSeriesGSTPatch
     End Sub
 
     Private Sub RefreshPUConfig()
-        Dim varIsAlradySave As Boolean = False
-        Dim SQLPUPRConfig As String
-        Dim SQLPUPRConfigIGST As String
+        Dim varHasSource As Boolean = False
+        Dim SQLPUConfig As String
+        Dim SQLPRConfig As String
 
         cmbPUConfig.DataSource = Nothing
         cmbPUConfig.Items.Clear()
@@ -187,19 +187,19 @@ Public Class FrmBillSeriesGSTPatch
             cmbPUIGST.SelectedIndex = 0
         End If
 
-        SQLPUPRConfigIGST = ""
-        SQLPUPRConfig = ""
+        SQLPRConfig = ""
+        SQLPUConfig = ""
 
         If ClsLOGICGlobal.PropLogicDB.IsSqlDatabase Then
             ' Candidate sources are PU configurations whose character at position 64 of config_1
             ' is 0 or 1. SUBSTRING for SQL Server and Mid for Access are both 1-based, so they
             ' pick the same character. The first list takes Number 0 or 1, the second takes Number
             ' 0 or 3.
-            SQLPUPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (substring(config_1,64,1)='1' or substring(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
-            SQLPUPRConfigIGST = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (substring(config_1,64,1)='1' or substring(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
+            SQLPUConfig = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (substring(config_1,64,1)='1' or substring(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
+            SQLPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg with (nolock) where rpt_category='PU' and (substring(config_1,64,1)='1' or substring(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
         Else
-            SQLPUPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
-            SQLPUPRConfigIGST = "select Rpt_Name,Rpt_Code from rpt_cfg where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
+            SQLPUConfig = "select Rpt_Name,Rpt_Code from rpt_cfg where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=1)  Order By Rpt_Code"
+            SQLPRConfig = "select Rpt_Name,Rpt_Code from rpt_cfg where rpt_category='PU' and (Mid(config_1,64,1)='1' or Mid(config_1,64,1)='0') and (Number=0 or Number=3)  Order By Rpt_Code"
         End If
 
 
@@ -213,14 +213,14 @@ Public Class FrmBillSeriesGSTPatch
         If dtPURConfig.Rows.Count < 2 Then
 
             Dim dtPuConfig As DataTable
-            dtPuConfig = DbLogicDb.ExecuteQuery(SQLPUPRConfig)
+            dtPuConfig = DbLogicDb.ExecuteQuery(SQLPUConfig)
 
             If dtPuConfig.Rows.Count > 0 Then
                 cmbPUConfig.DataSource = dtPuConfig
                 cmbPUConfig.DisplayMember = "Rpt_Name"
                 cmbPUConfig.ValueMember = "Rpt_Code"
                 cmbPUConfig.SelectedIndex = 0
-                varIsAlradySave = True
+                varHasSource = True
             End If
         End If
 
@@ -228,18 +228,18 @@ Public Class FrmBillSeriesGSTPatch
         If dtPRConfig.Rows.Count < 2 Then
             Dim dtPRPConfig As DataTable
             ' The purchase return source list comes from the Number 0 or 3 query.
-            dtPRPConfig = DbLogicDb.ExecuteQuery(SQLPUPRConfigIGST)
+            dtPRPConfig = DbLogicDb.ExecuteQuery(SQLPRConfig)
 
             If dtPRPConfig.Rows.Count > 0 Then
                 cmbPRConfig.DataSource = dtPRPConfig
                 cmbPRConfig.DisplayMember = "Rpt_Name"
                 cmbPRConfig.ValueMember = "Rpt_Code"
                 cmbPRConfig.SelectedIndex = 0
-                varIsAlradySave = True
+                varHasSource = True
             End If
         End If
         ' Save is enabled only when at least one of the two source lists was filled.
-        btnSavePUConfig.Enabled = varIsAlradySave
+        btnSavePUConfig.Enabled = varHasSource
     End Sub
     Private Sub RefreshBillSeries(ByVal paraBranchCode As Integer)
         cmbSaleBillSeries.DataSource = Nothing
@@ -270,14 +270,14 @@ Public Class FrmBillSeriesGSTPatch
         GroupBoxCHRSeries.Enabled = True
 
         Dim dtTaxRegions As New DataTable
-        Dim dtSR As New DataTable
-        Dim dtCH As New DataTable
-        Dim dtCHR As New DataTable
+        Dim dtSRTaxRegions As New DataTable
+        Dim dtCHTaxRegions As New DataTable
+        Dim dtCHRTaxRegions As New DataTable
 
-        Dim dtEdSLP As New DataTable
-        Dim dtSRP As New DataTable
-        Dim dtCHP As New DataTable
-        Dim dtCHRP As New DataTable
+        Dim dtSLPrints As New DataTable
+        Dim dtSRPrints As New DataTable
+        Dim dtCHPrints As New DataTable
+        Dim dtCHRPrints As New DataTable
 
         dtTaxRegions = DbLogicDb.ExecuteQuery("SELECT * FROM Tax_Regions")
         If dtTaxRegions.Rows.Count > 0 Then
@@ -285,22 +285,22 @@ Public Class FrmBillSeriesGSTPatch
             ' one position in the form's BindingContext, so picking a region in one list would
             ' move all four. If Tax_Regions is empty, the copies stay as new empty tables and the
             ' Rows.Count checks below skip binding.
-            dtSR = dtTaxRegions.Copy
-            dtCH = dtTaxRegions.Copy
-            dtCHR = dtTaxRegions.Copy
+            dtSRTaxRegions = dtTaxRegions.Copy
+            dtCHTaxRegions = dtTaxRegions.Copy
+            dtCHRTaxRegions = dtTaxRegions.Copy
         End If
 
-        dtEdSLP = DbLogicDb.ExecuteQuery("Select Rpt_Code,Rpt_Name From Rpt_Cfg Where Rpt_Category ='SALE-PRIN'")
-        If dtEdSLP.Rows.Count > 0 Then
+        dtSLPrints = DbLogicDb.ExecuteQuery("Select Rpt_Code,Rpt_Name From Rpt_Cfg Where Rpt_Category ='SALE-PRIN'")
+        If dtSLPrints.Rows.Count > 0 Then
             ' One print-format table per combo, for the same reason as the tax regions, so their
             ' selections stay independent.
-            dtSRP = dtEdSLP.Copy
-            dtCHP = dtEdSLP.Copy
-            dtCHRP = dtEdSLP.Copy
+            dtSRPrints = dtSLPrints.Copy
+            dtCHPrints = dtSLPrints.Copy
+            dtCHRPrints = dtSLPrints.Copy
         End If
 
-        Dim dtS As DataTable = GetSeries(paraBranchCode, False, "SL", False)
-        If dtS.Rows.Count > 0 Then
+        Dim dtSLSeries As DataTable = GetSeries(paraBranchCode, False, "SL", False)
+        If dtSLSeries.Rows.Count > 0 Then
             If dtTaxRegions.Rows.Count > 0 Then
                 cmbDefaultSLTaxRegion.DataSource = dtTaxRegions
                 cmbDefaultSLTaxRegion.DisplayMember = "Tax_Reg_Name"
@@ -308,8 +308,8 @@ Public Class FrmBillSeriesGSTPatch
                 cmbDefaultSLTaxRegion.SelectedIndex = 0
             End If
 
-            If dtEdSLP.Rows.Count > 0 Then
-                cmbSLDefaultPring.DataSource = dtEdSLP
+            If dtSLPrints.Rows.Count > 0 Then
+                cmbSLDefaultPring.DataSource = dtSLPrints
                 cmbSLDefaultPring.DisplayMember = "Rpt_Name"
                 cmbSLDefaultPring.ValueMember = "Rpt_Code"
                 If cmbSLDefaultPring.Items.Count > 0 Then
@@ -317,7 +317,7 @@ Public Class FrmBillSeriesGSTPatch
                 End If
             End If
 
-            cmbSaleBillSeries.DataSource = dtS
+            cmbSaleBillSeries.DataSource = dtSLSeries
             cmbSaleBillSeries.DisplayMember = "series"
             cmbSaleBillSeries.ValueMember = "series_code"
             cmbSaleBillSeries.SelectedIndex = 0
@@ -325,17 +325,17 @@ Public Class FrmBillSeriesGSTPatch
             GroupBoxSaleSeries.Enabled = False
         End If
 
-        Dim dtSR1 As DataTable = GetSeries(paraBranchCode, False, "SR", False)
-        If dtSR1.Rows.Count > 0 Then
-            If dtSR.Rows.Count > 0 Then
-                cmbDefaultSRTaxRegion.DataSource = dtSR
+        Dim dtSRSeries As DataTable = GetSeries(paraBranchCode, False, "SR", False)
+        If dtSRSeries.Rows.Count > 0 Then
+            If dtSRTaxRegions.Rows.Count > 0 Then
+                cmbDefaultSRTaxRegion.DataSource = dtSRTaxRegions
                 cmbDefaultSRTaxRegion.DisplayMember = "Tax_Reg_Name"
                 cmbDefaultSRTaxRegion.ValueMember = "Tax_Reg_Code"
                 cmbDefaultSRTaxRegion.SelectedIndex = 0
             End If
 
-            If dtSRP.Rows.Count > 0 Then
-                cmbSrDefaultPring.DataSource = dtSRP
+            If dtSRPrints.Rows.Count > 0 Then
+                cmbSrDefaultPring.DataSource = dtSRPrints
                 cmbSrDefaultPring.DisplayMember = "Rpt_Name"
                 cmbSrDefaultPring.ValueMember = "Rpt_Code"
                 If cmbSrDefaultPring.Items.Count > 0 Then
@@ -343,7 +343,7 @@ Public Class FrmBillSeriesGSTPatch
                 End If
             End If
 
-            cmbSRBillSeries.DataSource = dtSR1
+            cmbSRBillSeries.DataSource = dtSRSeries
             cmbSRBillSeries.DisplayMember = "series"
             cmbSRBillSeries.ValueMember = "series_code"
             cmbSRBillSeries.SelectedIndex = 0
@@ -352,17 +352,17 @@ Public Class FrmBillSeriesGSTPatch
         End If
 
 
-        Dim dtC1 As DataTable = GetSeries(paraBranchCode, False, "CH", False)
-        If dtC1.Rows.Count > 0 Then
-            If dtCH.Rows.Count > 0 Then
-                cmbDefaultCHTaxRegion.DataSource = dtCH
+        Dim dtCHSeries As DataTable = GetSeries(paraBranchCode, False, "CH", False)
+        If dtCHSeries.Rows.Count > 0 Then
+            If dtCHTaxRegions.Rows.Count > 0 Then
+                cmbDefaultCHTaxRegion.DataSource = dtCHTaxRegions
                 cmbDefaultCHTaxRegion.DisplayMember = "Tax_Reg_Name"
                 cmbDefaultCHTaxRegion.ValueMember = "Tax_Reg_Code"
                 cmbDefaultCHTaxRegion.SelectedIndex = 0
             End If
 
-            If dtCHP.Rows.Count > 0 Then
-                cmbCHDefaultPring.DataSource = dtCHP
+            If dtCHPrints.Rows.Count > 0 Then
+                cmbCHDefaultPring.DataSource = dtCHPrints
                 cmbCHDefaultPring.DisplayMember = "Rpt_Name"
                 cmbCHDefaultPring.ValueMember = "Rpt_Code"
                 If cmbCHDefaultPring.Items.Count > 0 Then
@@ -370,7 +370,7 @@ Public Class FrmBillSeriesGSTPatch
                 End If
             End If
 
-            cmbChallanSeries.DataSource = dtC1
+            cmbChallanSeries.DataSource = dtCHSeries
             cmbChallanSeries.DisplayMember = "series"
             cmbChallanSeries.ValueMember = "series_code"
             cmbChallanSeries.SelectedIndex = 0
@@ -380,16 +380,16 @@ Public Class FrmBillSeriesGSTPatch
 
         ' Challan returns are CH series flagged Show_In_Chal_SR. The challan list above takes the
         ' unflagged ones.
-        Dim dtCR1 As DataTable = GetSeries(paraBranchCode, False, "CH", True)
-        If dtCR1.Rows.Count > 0 Then
-            If dtCHR.Rows.Count > 0 Then
-                cmbDefaultCHRTaxRegion.DataSource = dtCHR
+        Dim dtCHRSeries As DataTable = GetSeries(paraBranchCode, False, "CH", True)
+        If dtCHRSeries.Rows.Count > 0 Then
+            If dtCHRTaxRegions.Rows.Count > 0 Then
+                cmbDefaultCHRTaxRegion.DataSource = dtCHRTaxRegions
                 cmbDefaultCHRTaxRegion.DisplayMember = "Tax_Reg_Name"
                 cmbDefaultCHRTaxRegion.ValueMember = "Tax_Reg_Code"
                 cmbDefaultCHRTaxRegion.SelectedIndex = 0
             End If
-            If dtCHRP.Rows.Count > 0 Then
-                cmbCHRDefaultPring.DataSource = dtCHRP
+            If dtCHRPrints.Rows.Count > 0 Then
+                cmbCHRDefaultPring.DataSource = dtCHRPrints
                 cmbCHRDefaultPring.DisplayMember = "Rpt_Name"
                 cmbCHRDefaultPring.ValueMember = "Rpt_Code"
                 If cmbCHRDefaultPring.Items.Count > 0 Then
@@ -398,7 +398,7 @@ Public Class FrmBillSeriesGSTPatch
             End If
 
 
-            cmbChallanReturnSeries.DataSource = dtCR1
+            cmbChallanReturnSeries.DataSource = dtCHRSeries
             cmbChallanReturnSeries.DisplayMember = "series"
             cmbChallanReturnSeries.ValueMember = "series_code"
             cmbChallanReturnSeries.SelectedIndex = 0
@@ -852,45 +852,45 @@ Public Class FrmBillSeriesGSTPatch
     End Sub
 
     Private Sub btnSavePUConfig_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnSavePUConfig.Click
-        Dim varPaySeriesSaved As Boolean = False
-        Dim varRecSeriesSaved As Boolean = False
+        Dim varConfigSaved As Boolean = False
+        Dim varPUConfigSaved As Boolean = False
         Try
             VarInProgress = True
             Me.Cursor = Cursors.WaitCursor
             If cmbPUConfig.Items.Count > 0 Then
-                ' varRecSeriesSaved ends up holding the result of the last SavePUConfig call made.
+                ' varPUConfigSaved ends up holding the result of the last SavePUConfig call made.
                 ' Earlier results are overwritten, so a failed call followed by a successful one
                 ' still counts as saved.
-                varPaySeriesSaved = ObjClassGSTPatch.SavePUConfig(cmbPUConfig.SelectedValue, "PURCHASE VOUCHER - CGST/SGST", cmbPUCGSTSGST.SelectedValue, "PU")
-                If varPaySeriesSaved Then varRecSeriesSaved = True
-                varPaySeriesSaved = ObjClassGSTPatch.SavePUConfig(cmbPUConfig.SelectedValue, "PURCHASE VOUCHER - IGST", cmbPUIGST.SelectedValue, "PU")
+                varConfigSaved = ObjClassGSTPatch.SavePUConfig(cmbPUConfig.SelectedValue, "PURCHASE VOUCHER - CGST/SGST", cmbPUCGSTSGST.SelectedValue, "PU")
+                If varConfigSaved Then varPUConfigSaved = True
+                varConfigSaved = ObjClassGSTPatch.SavePUConfig(cmbPUConfig.SelectedValue, "PURCHASE VOUCHER - IGST", cmbPUIGST.SelectedValue, "PU")
 
-                If varPaySeriesSaved Then
-                    varRecSeriesSaved = True
+                If varConfigSaved Then
+                    varPUConfigSaved = True
                 Else
-                    varRecSeriesSaved = False
+                    varPUConfigSaved = False
                 End If
 
             End If
             If cmbPRConfig.Items.Count > 0 Then
 
-                varPaySeriesSaved = ObjClassGSTPatch.SavePUConfig(cmbPRConfig.SelectedValue, "PURCHASE RETURN - CGST/SGST", cmbPUCGSTSGST.SelectedValue, "PR")
-                If varPaySeriesSaved Then
-                    varRecSeriesSaved = True
+                varConfigSaved = ObjClassGSTPatch.SavePUConfig(cmbPRConfig.SelectedValue, "PURCHASE RETURN - CGST/SGST", cmbPUCGSTSGST.SelectedValue, "PR")
+                If varConfigSaved Then
+                    varPUConfigSaved = True
                 Else
-                    varRecSeriesSaved = False
+                    varPUConfigSaved = False
                 End If
 
-                varPaySeriesSaved = ObjClassGSTPatch.SavePUConfig(cmbPRConfig.SelectedValue, "PURCHASE RETURN - IGST", cmbPUIGST.SelectedValue, "PR")
-                If varPaySeriesSaved Then
-                    varRecSeriesSaved = True
+                varConfigSaved = ObjClassGSTPatch.SavePUConfig(cmbPRConfig.SelectedValue, "PURCHASE RETURN - IGST", cmbPUIGST.SelectedValue, "PR")
+                If varConfigSaved Then
+                    varPUConfigSaved = True
                 Else
-                    varRecSeriesSaved = False
+                    varPUConfigSaved = False
                 End If
 
             End If
 
-            If varRecSeriesSaved Then
+            If varPUConfigSaved Then
                 ' Save is disabled after the refresh regardless of what RefreshPUConfig set.
                 RefreshPUConfig()
                 btnSavePUConfig.Enabled = False
@@ -902,7 +902,7 @@ Public Class FrmBillSeriesGSTPatch
         Finally
             Me.Cursor = Cursors.Default
             VarInProgress = False
-            If varRecSeriesSaved Then
+            If varPUConfigSaved Then
                 ' Reuses the sale-series step of MoveToNext, which focuses the sale return combo
                 ' if its group is enabled.
                 MoveToNext("SL")
