@@ -167,7 +167,7 @@ Public Class FrmBillSeriesGSTPatch
         cmbPRConfig.DataSource = Nothing
         cmbPRConfig.Items.Clear()
 
-        Dim dttaxRegion As New DataTable
+        Dim dttaxRegion As DataTable
         ' GST_Type 1 regions feed the CGST/SGST combo and GST_Type 2 regions feed the IGST combo.
         ' Both combos are used for purchase and purchase return alike.
         dttaxRegion = DbLogicDb.ExecuteQuery("SELECT * FROM Tax_Regions Where GST_Type = 1")
@@ -178,7 +178,7 @@ Public Class FrmBillSeriesGSTPatch
             cmbPUCGSTSGST.SelectedIndex = 0
         End If
 
-        Dim dttaxRegionIGST As New DataTable
+        Dim dttaxRegionIGST As DataTable
         dttaxRegionIGST = DbLogicDb.ExecuteQuery("SELECT * FROM Tax_Regions Where GST_Type = 2")
         If dttaxRegionIGST.Rows.Count > 0 Then
             cmbPUIGST.DataSource = dttaxRegionIGST
@@ -269,12 +269,12 @@ Public Class FrmBillSeriesGSTPatch
         GroupBoxChSeries.Enabled = True
         GroupBoxCHRSeries.Enabled = True
 
-        Dim dtTaxRegions As New DataTable
+        Dim dtTaxRegions As DataTable
         Dim dtSRTaxRegions As New DataTable
         Dim dtCHTaxRegions As New DataTable
         Dim dtCHRTaxRegions As New DataTable
 
-        Dim dtSLPrints As New DataTable
+        Dim dtSLPrints As DataTable
         Dim dtSRPrints As New DataTable
         Dim dtCHPrints As New DataTable
         Dim dtCHRPrints As New DataTable
@@ -655,7 +655,7 @@ Public Class FrmBillSeriesGSTPatch
                 ' it, since GetSeries sorts by order_. Example: a source with Order_ 5 gives 4,
                 ' and Order_ 0 or no matching row gives -1.
                 Dim varOrder As Integer = GetSeriesOrder(cmbBranchSelection.SelectedValue, False, "SL", False)
-                If Val(varOrder) > 0 Then
+                If varOrder > 0 Then
                     varOrder = varOrder - 1
                 Else
                     varOrder = -1
@@ -666,7 +666,7 @@ Public Class FrmBillSeriesGSTPatch
                 ' equals the selected series text for this branch. Quotes in the name are doubled
                 ' for the SQL literal. When no row matches, SeriesFromCode is 0 and nothing is
                 ' saved or reported.
-                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbSaleBillSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & CStr(cmbBranchSelection.SelectedValue) & "") & "")
+                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbSaleBillSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & cmbBranchSelection.SelectedValue & "") & "")
                 If SeriesFromCode > 0 Then
                     ' ToUpper covers pasted text, which does not raise KeyPress and so skips the
                     ' uppercase conversion in the KeyPress handler.
@@ -704,12 +704,12 @@ Public Class FrmBillSeriesGSTPatch
                     Exit Sub
                 End If
                 Dim varOrder As Integer = GetSeriesOrder(cmbBranchSelection.SelectedValue, False, "SR", False)
-                If Val(varOrder) > 0 Then
+                If varOrder > 0 Then
                     varOrder = varOrder - 1
                 Else
                     varOrder = -1
                 End If
-                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbSRBillSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & CStr(cmbBranchSelection.SelectedValue) & "") & "")
+                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbSRBillSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & cmbBranchSelection.SelectedValue & "") & "")
                 If SeriesFromCode > 0 Then
                     If ObjClassGSTPatch.SaveSaleBillSeries(cmbBranchSelection.SelectedValue, SeriesFromCode, txtNewSRSeries.Text.Trim.ToUpper, "SR", cmbDefaultSRTaxRegion.SelectedValue, Val(cmbSrDefaultPring.SelectedValue & ""), varOrder) Then
                         RefreshBillSeries(cmbBranchSelection.SelectedValue)
@@ -741,13 +741,13 @@ Public Class FrmBillSeriesGSTPatch
                     Exit Sub
                 End If
                 Dim varOrder As Integer = GetSeriesOrder(cmbBranchSelection.SelectedValue, False, "CH", False)
-                If Val(varOrder) > 0 Then
+                If varOrder > 0 Then
                     varOrder = varOrder - 1
                 Else
                     varOrder = -1
                 End If
 
-                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbChallanSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & CStr(cmbBranchSelection.SelectedValue) & "") & "")
+                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbChallanSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & cmbBranchSelection.SelectedValue & "") & "")
                 If SeriesFromCode > 0 Then
                     If ObjClassGSTPatch.SaveSaleBillSeries(cmbBranchSelection.SelectedValue, SeriesFromCode, txtNewChallanSeries.Text.Trim.ToUpper, "CH", cmbDefaultCHTaxRegion.SelectedValue, Val(cmbCHDefaultPring.SelectedValue & ""), varOrder) Then
                         RefreshBillSeries(cmbBranchSelection.SelectedValue)
@@ -779,12 +779,12 @@ Public Class FrmBillSeriesGSTPatch
                     Exit Sub
                 End If
                 Dim varOrder As Integer = GetSeriesOrder(cmbBranchSelection.SelectedValue, False, "CH", True)
-                If Val(varOrder) > 0 Then
+                If varOrder > 0 Then
                     varOrder = varOrder - 1
                 Else
                     varOrder = -1
                 End If
-                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbChallanReturnSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & CStr(cmbBranchSelection.SelectedValue) & "") & "")
+                Dim SeriesFromCode As Double = Val(DbLogicDb.ExecuteScaler("select Rpt_Code from rpt_cfg where rpt_Name=('" & cmbChallanReturnSeries.Text.Trim.Replace("'", "''") & "') and Rpt_Category ='SALE' and Branch_Code=" & cmbBranchSelection.SelectedValue & "") & "")
                 If SeriesFromCode > 0 Then
                     ' Passes "CHR" as the type for the new series, while the source list is type
                     ' CH filtered by Show_In_Chal_SR.
