@@ -590,7 +590,7 @@ Public Class ClassGSTBillSeriesPatch
         Dim dsrptRequiredCol2 As New LogicDataSet
         Dim dsrptconfig As New LogicDataSet
         Dim hashList As Dictionary(Of String, String)
-        Dim VarSeriesKey As String
+        Dim VarColumnKey As String
         Dim VarQuery As String
         Dim NewRptCode As Int32 = 0
 
@@ -629,8 +629,8 @@ Public Class ClassGSTBillSeriesPatch
                 If dsrptRequiredCol2.RecordCount > 0 Then
                     dsrptRequiredCol2.MoveFirst()
                     While Not dsrptRequiredCol2.EOF
-                        VarSeriesKey = NewRptCode & "|" & dsrptRequiredCol2.GetFieldValue("rpt_columns_code")
-                        hashList.Add(VarSeriesKey, VarSeriesKey)
+                        VarColumnKey = NewRptCode & "|" & dsrptRequiredCol2.GetFieldValue("rpt_columns_code")
+                        hashList.Add(VarColumnKey, VarColumnKey)
                         dsrptRequiredCol2.MoveNext()
                     End While
                 End If
@@ -642,11 +642,11 @@ Public Class ClassGSTBillSeriesPatch
                 If dsrptRequiredCol.RecordCount > 0 Then
                     dsrptRequiredCol.MoveFirst()
                     While Not dsrptRequiredCol.EOF
-                        VarSeriesKey = NewRptCode & "|" & dsrptRequiredCol.GetFieldValue("rpt_columns_code")
+                        VarColumnKey = NewRptCode & "|" & dsrptRequiredCol.GetFieldValue("rpt_columns_code")
                         ' Existing rows only get their default name, length, decimals, type and
                         ' VariableColumn refreshed from RptColumns. Missing ones are inserted with
                         ' Use_Column False.
-                        If hashList.ContainsKey(VarSeriesKey) Then
+                        If hashList.ContainsKey(VarColumnKey) Then
                             VarQuery = "Update RptRequiredcolumns Set Defa_Name='" & (dsrptRequiredCol.GetFieldValue("Defa_Name") & "").Replace("'", "''") & "'"
                             VarQuery = VarQuery & ",Defa_Len=" & dsrptRequiredCol.GetFieldValue("Defa_Len") & ""
                             VarQuery = VarQuery & ",Defa_Dec=" & dsrptRequiredCol.GetFieldValue("Defa_Dec") & ""
